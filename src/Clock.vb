@@ -455,8 +455,10 @@ Public Class Clock
         Dim regKey As RegistryKey
         Dim regKeyToStartWithWindows As RegistryKey
 
-        Dim centralTop As Integer = Screen.PrimaryScreen.WorkingArea.Height \ 2 - Height \ 2
-        Dim centralLeft As Integer = Screen.PrimaryScreen.WorkingArea.Width \ 2 - Width \ 2
+        ' Centred for the default size, which a first start sets; Height and Width are still the
+        ' designer's here.
+        Dim centralTop As Integer = Screen.PrimaryScreen.WorkingArea.Height \ 2 - DEFAULT_CLOCK_SIZE \ 2
+        Dim centralLeft As Integer = Screen.PrimaryScreen.WorkingArea.Width \ 2 - DEFAULT_CLOCK_SIZE \ 2
 
         regKey = Registry.CurrentUser.OpenSubKey("Software\" & strAppName & "\ApplicationSetting")
         ' On first run, or with no saved settings, the clock starts at the default size and
