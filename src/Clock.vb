@@ -71,7 +71,9 @@ Public Class Clock
         DrawClockHands()
 
         ' Finally Create from our traced image
-        Me.CreateGraphics.DrawImage(OffScreenBmp, 0, 0)
+        Dim clockGraphics As Graphics = Me.CreateGraphics
+        clockGraphics.DrawImage(OffScreenBmp, 0, 0)
+        clockGraphics.Dispose()
     End Sub
 
     Private Sub DrawClockFace()
@@ -90,6 +92,8 @@ Public Class Clock
 
         ' Draw clock background and edge
         Dim ClockEdgePen As New Pen(Color.Black, GetSizebyRatio(3))
+        Dim HourMarkPen As New Pen(Color.Black, GetSizebyRatio(2))
+        Dim MinuteMarkPen As New Pen(Color.Black, GetSizebyRatio(1))
         ' The 1-pixel inset keeps the edge ellipse inside the elliptical window region.
         Dim r As New Rectangle(1, 1, Width - 2, Height - 2)
         Dim brush As New Drawing2D.LinearGradientBrush(r, _
@@ -118,13 +122,13 @@ Public Class Clock
                 ' Minutes 0, 15, 30 and 45 fall at 12, 3, 6 and 9 o'clock. The 60 rotations of 6
                 ' degrees total exactly 360.
                 Case 0, 15, 30, 45 ' draw quadrant indicators
-                    OffScreenGraphics.DrawLine(New Pen(Color.Black, GetSizebyRatio(3)), 0, -r1, 0, -r1 + GetSizebyRatio(7))
+                    OffScreenGraphics.DrawLine(ClockEdgePen, 0, -r1, 0, -r1 + GetSizebyRatio(7))
 
                 Case 5, 10, 20, 25, 35, 40, 50, 55 ' hour indicator
-                    OffScreenGraphics.DrawLine(New Pen(Color.Black, GetSizebyRatio(2)), 0, -r1, 0, -r1 + GetSizebyRatio(5))
+                    OffScreenGraphics.DrawLine(HourMarkPen, 0, -r1, 0, -r1 + GetSizebyRatio(5))
 
                 Case Else ' small mark every minute
-                    OffScreenGraphics.DrawLine(New Pen(Color.Black, GetSizebyRatio(1)), 0, -r1, 0, -r1 + GetSizebyRatio(3))
+                    OffScreenGraphics.DrawLine(MinuteMarkPen, 0, -r1, 0, -r1 + GetSizebyRatio(3))
             End Select
 
             ' rotate 1/60 circle (best to do it at END of the for loop)
@@ -134,6 +138,8 @@ Public Class Clock
         ' dispose of the drawing tools
         ClockEdgePen.Dispose()
         ClockEdgePen = Nothing
+        HourMarkPen.Dispose()
+        MinuteMarkPen.Dispose()
 
         brush.Dispose()
         brush = Nothing
@@ -142,6 +148,7 @@ Public Class Clock
         OffScreenBmp = New Bitmap(Me.Width, Me.Height)
         ' OffScreenGraphics is retargeted from the face bitmap to the per-tick buffer, because
         ' DrawClock draws through it every second.
+        OffScreenGraphics.Dispose()
         OffScreenGraphics = Graphics.FromImage(OffScreenBmp)
 
         OffScreenGraphics.DrawImage(bmpClockFace, 0, 0)
@@ -247,16 +254,22 @@ Public Class Clock
         ' not just jumping on the hour
         OffScreenGraphics.RotateTransform(hour * 30 + (minute \ 2))
         Dim l As Integer = handLength * 0.6
-        OffScreenGraphics.DrawLine(New Pen(Color.Black, GetSizebyRatio(5)), 0, -l, 0, GetSizebyRatio(6))
+        Dim handPen As New Pen(Color.Black, GetSizebyRatio(5))
+        OffScreenGraphics.DrawLine(handPen, 0, -l, 0, GetSizebyRatio(6))
+        handPen.Dispose()
 
         ' draw minute hand;  add  (secs/12) to make it keep moving
         OffScreenGraphics.RotateTransform(minute * 6 + (second \ 12) - (hour * 30 + (minute \ 2)))
         l = handLength * 0.9
-        OffScreenGraphics.DrawLine(New Pen(Color.Black, GetSizebyRatio(3)), 0, -l, 0, GetSizebyRatio(6))
+        handPen = New Pen(Color.Black, GetSizebyRatio(3))
+        OffScreenGraphics.DrawLine(handPen, 0, -l, 0, GetSizebyRatio(6))
+        handPen.Dispose()
 
         ' draw second hand (always rotates one at a time)
         OffScreenGraphics.RotateTransform(second * 6 - (minute * 6 + (second \ 12)))
-        OffScreenGraphics.DrawLine(New Pen(Color.Red, GetSizebyRatio(1)), 0, -handLength, 0, GetSizebyRatio(10))
+        handPen = New Pen(Color.Red, GetSizebyRatio(1))
+        OffScreenGraphics.DrawLine(handPen, 0, -handLength, 0, GetSizebyRatio(10))
+        handPen.Dispose()
 
         ' put a dot in the middle of the clock
         OffScreenGraphics.FillEllipse(Brushes.Red, GetSizebyRatio(-3), GetSizebyRatio(-3), GetSizebyRatio(6), GetSizebyRatio(6))
@@ -331,7 +344,9 @@ Public Class Clock
 
         '------------------------------------------------------------
         ' now calculate the width as it should be
-        Dim dpiRatio As Single = Me.CreateGraphics.DpiX / Me.CreateGraphics.DpiY
+        Dim clockGraphics As Graphics = Me.CreateGraphics
+        Dim dpiRatio As Single = clockGraphics.DpiX / clockGraphics.DpiY
+        clockGraphics.Dispose()
         Width = Height * dpiRatio
 
         '------------------------------------------------------------
@@ -420,11 +435,15 @@ Public Class Clock
 
         regKey = Registry.CurrentUser.OpenSubKey("Software\" & strAppName, True)
         If regKey Is Nothing Then
-            regKey = Registry.CurrentUser.OpenSubKey("Software", True).CreateSubKey(strAppName)
+            Dim softwareKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software", True)
+            regKey = softwareKey.CreateSubKey(strAppName)
+            softwareKey.Close()
         End If
 
         If Not regKey Is Nothing Then
-            regKey = regKey.CreateSubKey("ApplicationSetting")
+            Dim appKey As RegistryKey = regKey
+            regKey = appKey.CreateSubKey("ApplicationSetting")
+            appKey.Close()
 
             If Not regKey Is Nothing Then
                 With regKey
@@ -445,6 +464,7 @@ Public Class Clock
                     .SetValue("SyncClockOnStartup", cmenuSynchronizeSystemClockAutoSyncAtStartup.Checked)
                     .SetValue("silentSyncOnStartup", cmenuSynchronizeSystemClocksilent.Checked)
                 End With
+                regKey.Close()
             End If
         End If
     End Sub
@@ -510,6 +530,7 @@ Public Class Clock
                 ' True keeps the loaded Height; the default argument would reset it to 100.
                 ResizeClock(ignoreSizeChanges:=True)
             End With
+            regKey.Close()
         End If
 
         regKeyToStartWithWindows = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run")
@@ -517,6 +538,7 @@ Public Class Clock
             ' The item is checked only if the Run entry equals this exact executable path, so a
             ' moved executable shows as unchecked.
             cmenuStartWithWindows.Checked = (CStr(regKeyToStartWithWindows.GetValue(Application.ProductName, "")) = Application.ExecutablePath)
+            regKeyToStartWithWindows.Close()
         End If
 
         SetupMenuItemsSetting()
@@ -534,6 +556,7 @@ Public Class Clock
                 ' Passing False means a missing value is not an error.
                 regKeyToStartWithWindows.DeleteValue(Application.ProductName, False)
             End If
+            regKeyToStartWithWindows.Close()
             ' The checkmark changes only if the Run key could be opened.
             cmenuStartWithWindows.Checked = enable
         End If
@@ -755,6 +778,8 @@ Public Class Clock
             .chkShow24HoursDigitsTime.Checked = cmenuShow24HoursDigitsTime.Checked
             .chkShowDate.Checked = cmenuClockFaceShowDate.Checked
             .chkShowDay.Checked = cmenuClockFaceShowDay.Checked
+            ' Load sets the size's real Maximum; until then it is the designer's 990.
+            .updnClockSize.Maximum = Math.Max(.updnClockSize.Maximum, Height)
             .updnClockSize.Value = Height
             .updnTransparence.Value = CInt((1 - Opacity) * 100)
             .lblClockFaceColor.BackColor = DefaultClockFaceColor

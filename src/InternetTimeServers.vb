@@ -69,7 +69,9 @@ Public Class InternetTimeServers
     Private Shared Function GetTimeServers() As String
         Dim regKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\" & Application.ProductName & "\ApplicationSetting")
         If regKey Is Nothing Then Return DEFAULT_TIME_SERVERS
-        Return CStr(regKey.GetValue("TimeServers", DEFAULT_TIME_SERVERS))
+        Dim servers As String = CStr(regKey.GetValue("TimeServers", DEFAULT_TIME_SERVERS))
+        regKey.Close()
+        Return servers
     End Function
 
     ''' <summary>

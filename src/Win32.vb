@@ -3,7 +3,7 @@ Imports System.Runtime.InteropServices
 Public Class Win32
     Public Const SND_SYNC As Integer = &H0 ' play synchronously (default) 
     Public Const SND_ASYNC As Integer = &H1 ' play asynchronously 
-    Public Const SND_RESOURCE As Integer = &H4004 ' name is resource name or atom 
+    Public Const SND_RESOURCE As Integer = &H40004 ' name is resource name or atom 
     Public Const SND_FILENAME As Integer = &H20000 ' name is file name 
     Public Const SND_ALIS_ID As Integer = &H10000 ' name is WIN.INI [sounds] entry identifier 
     Public Const SND_MEMORY As Integer = &H4 ' name is a memory pointer entry 

@@ -178,6 +178,16 @@ Public Class ClockTests
         Assert.Equal(0.7, c.Opacity, 3)
         Assert.Equal(Color.Red.ToArgb(), c.DefaultClockFaceColor.ToArgb())
         Assert.True(c.cmenuStartWithWindows.Checked)
+
+        ' A clock grown past the designer's 990 on a taller screen opens the dialog at its Maximum.
+        c.Height = 1000
+        Using New Answerer(Sub(f)
+                               shownSize = DirectCast(f, SetClockFace).updnClockSize.Value
+                               DirectCast(f, SetClockFace).Button2.PerformClick()
+                           End Sub)
+            c.cmenuClockFaceSetting.PerformClick()
+        End Using
+        Assert.Equal(CDec(CInt(WorkingArea.Height / 10) * 10), shownSize)
     End Sub
 
     <Fact>
