@@ -51,8 +51,7 @@ Public Class Clock
 
 #Region "Main procedures"
     Private Sub PlaySound(ByVal soundStream() As Byte)
-        ' SND_ASYNC Or SND_MEMORY Or SND_NOSTOP Or SND_NOWAIT
-        Win32.sndPlaySoundA(soundStream, &H2015)
+        Win32.sndPlaySoundA(soundStream, Win32.SND_ASYNC Or Win32.SND_MEMORY Or Win32.SND_NOSTOP Or Win32.SND_NOWAIT)
     End Sub
 
     ''' <summary>
