@@ -379,7 +379,7 @@ Public Class Clock
 
     End Sub
 
-    Private Sub ChangeTranspancy(Optional ByVal IncreasePercentageBy As Integer = 0)
+    Private Sub ChangeTransparence(Optional ByVal IncreasePercentageBy As Integer = 0)
 
         ' The argument is a percentage step applied to Opacity; 0 resets it to
         ' DefaultTransparence. Opacity is clamped to the range LEAST_TRANSPARENCE to 1, so 0.80
@@ -488,7 +488,7 @@ Public Class Clock
 
             Top = centralTop
             Left = centralLeft
-            ChangeTranspancy()
+            ChangeTransparence()
 
         Else
             With regKey
@@ -688,15 +688,15 @@ Public Class Clock
 
 #Region "cmenuTransparence Menu"
     Private Sub cmenuTransparenceMore_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmenuTransparenceMore.Click
-        ChangeTranspancy(IncreasePercentageBy:=-5)
+        ChangeTransparence(IncreasePercentageBy:=-5)
     End Sub
 
     Private Sub cmenuTransparenceLess_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmenuTransparenceLess.Click
-        ChangeTranspancy(IncreasePercentageBy:=+5)
+        ChangeTransparence(IncreasePercentageBy:=+5)
     End Sub
 
     Private Sub cmenuTransparenceReset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmenuTransparenceReset.Click
-        ChangeTranspancy()
+        ChangeTransparence()
     End Sub
 #End Region
 
