@@ -306,7 +306,7 @@ Public Class Clock
         ' Drawing coordinates are designed for a 100-pixel clock and scaled by the current height.
         ' The Double result is rounded to Integer with banker's rounding: at height 150, 7 gives
         ' 10.5, which becomes 10.
-        Return value * (Height / 100)
+        Return value * (Height / DEFAULT_CLOCK_SIZE)
     End Function
 
     Private Sub ResizeClock(Optional ByVal increaseBy As Integer = 0, Optional ByVal ignoreSizeChanges As Boolean = False)
@@ -575,9 +575,8 @@ Public Class Clock
         cmenuClockSizeSmaller.Enabled = Height > SMALLEST_CLOCK_SIZE
         cmenuClockSizeBigger.Enabled = Height < Screen.PrimaryScreen.WorkingArea.Height
         cmenuClockSizeReset.Enabled = Height <> DEFAULT_CLOCK_SIZE
-        ' Height / 100 * 100 equals Height, so the percentage relative to the 100-pixel default is
-        ' the pixel height.
-        cmenuClockSize.Text = "&Size (" & CInt(((Height / 100) * 100)).ToString & "%)"
+        ' The size is shown as a percentage of DEFAULT_CLOCK_SIZE.
+        cmenuClockSize.Text = "&Size (" & CInt(Height / DEFAULT_CLOCK_SIZE * 100).ToString & "%)"
 
     End Sub
 
