@@ -5,7 +5,7 @@ Public Class Win32
     Public Const SND_ASYNC As Integer = &H1 ' play asynchronously 
     Public Const SND_RESOURCE As Integer = &H40004 ' name is resource name or atom 
     Public Const SND_FILENAME As Integer = &H20000 ' name is file name 
-    Public Const SND_ALIS_ID As Integer = &H10000 ' name is WIN.INI [sounds] entry identifier 
+    Public Const SND_ALIAS_ID As Integer = &H110000 ' name is WIN.INI [sounds] entry identifier 
     Public Const SND_MEMORY As Integer = &H4 ' name is a memory pointer entry 
     Public Const SND_NOWAIT As Integer = &H2000 ' don't wait if the driver is busy 
     Public Const SND_LOOP As Integer = &H8 ' loop repeatedly: SND_ASYNC only 
