@@ -430,7 +430,7 @@ Public Class Clock
     Private Sub SaveSetting()
 
         Dim strAppName As String = Application.ProductName()
-        Dim regKey As Microsoft.Win32.RegistryKey
+        Dim regKey As RegistryKey
 
         regKey = Registry.CurrentUser.OpenSubKey("Software\" & strAppName, True)
         If regKey Is Nothing Then
@@ -581,15 +581,10 @@ Public Class Clock
     End Sub
 
     Private Function HasMultipleInstances() As Boolean
-        Dim Ary() As System.Diagnostics.Process
-        Ary = Process.GetProcessesByName("briteRel")
-
-        Return (Ary.Length > 1)
+        Return Process.GetProcessesByName("briteRel").Length > 1
     End Function
 
 #End Region
-
-#Region "Synchronize System Clock"
 
 #Region "Synchronize System Clock"
 
@@ -645,8 +640,6 @@ Public Class Clock
     Private Sub SynchronizeSystemClockSilentlyWhenNoChanges()
         InternetTimeServers.SynchronizeSystemClock(InternetTimeServers.SilentTypes.SilentWhenNoChanges)
     End Sub
-
-#End Region
 
 #End Region
 
