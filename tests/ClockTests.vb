@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports Microsoft.Win32
 
 ''' <summary>
-''' The jobs of the right-click menu and its dialogs, through a Clock opened as Clock.Main opens it.
+''' The right-click menu and its dialogs, used through a Clock opened as Clock.Main opens it.
 ''' </summary>
 Public Class ClockTests
     Implements IDisposable
